@@ -29,6 +29,29 @@ Public Class ScanModeTests
     End Sub
 
     <Fact>
+    Public Sub PortThatCannotOpenIsReportedAndTheDialogWarnsAndAsksNothing()
+        RunOnUiThread(Sub()
+                          Dim captions As New List(Of String)
+                          Dim tmrClose As Timer = CloseMessageBoxes(captions)
+                          Dim main As frmMain = ShowMainWindow(IO.Path.Combine(IO.Path.GetTempPath(), "wedge-no-such-port"))
+                          Try
+                              Assert.Equal({main.Text}, captions)
+                              Assert.False(main.sptComPort.IsOpen)
+
+                              Dim dialog As frmScanMode = Global._1861Wedge.My.MyProject.Forms.frmScanMode
+                              gblEnumSCmnd = enumSCmnd.SetScanModeMulti
+                              dialog.Show()
+                              Assert.Equal({main.Text, dialog.Text}, captions)
+                              Assert.Equal(enumSCmnd.SetScanModeMulti, gblEnumSCmnd)
+                              dialog.Close()
+                          Finally
+                              tmrClose.Dispose()
+                              main.Close()
+                          End Try
+                      End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LoadShowsTheReadersTagCount()
         WithDialog(Sub(peer, dialog)
                        peer.Reply("7")

@@ -31,6 +31,22 @@ Module TestUi
         Return condition()
     End Function
 
+    ''' <summary>Closes each message box that the program shows from now on, keeping its caption.</summary>
+    Public Function CloseMessageBoxes(ByVal captions As List(Of String)) As Timer
+        Dim tmrClose As New Timer
+        tmrClose.Interval = 50
+        AddHandler tmrClose.Tick, Sub()
+                                      For Each frmOpen As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                          If frmOpen.GetType().Name = "MessageBoxForm" Then
+                                              captions.Add(frmOpen.Text)
+                                              frmOpen.Close()
+                                          End If
+                                      Next
+                                  End Sub
+        tmrClose.Start()
+        Return tmrClose
+    End Function
+
     ''' <summary>Writes [COMSET] for the port and shows frmMain, which reads it and opens the port.</summary>
     Public Function ShowMainWindow(ByVal strPortName As String) As frmMain
         Dim strIniFile As String = Application.StartupPath & "\" & APP_INIFILE
