@@ -64,8 +64,9 @@ Public Class ScanModeTests
     Public Sub SetSingleSendsOneCommandAndClosesOnItsOK()
         WithDialog(Sub(peer, dialog)
                        dialog.btnSet.PerformClick()
-                       Assert.True(WaitFor(Function() peer.Received.EndsWith(vbCr & "#@rf_scan=6" & vbCr)), peer.Received)
-                       Assert.False(WaitFor(Function() peer.Received.Length > 27, 300), peer.Received)
+                       Dim strExpected As String = "#@rf_mtagcnt?" & vbCr & "#@rf_scan=6" & vbCr
+                       Assert.True(WaitFor(Function() peer.Received = strExpected), peer.Received)
+                       Assert.False(WaitFor(Function() peer.Received <> strExpected, 300), peer.Received)
                        Assert.Equal(6, gblTypStatus.intScanMode)
 
                        peer.Reply("OK")
