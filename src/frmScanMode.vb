@@ -70,6 +70,12 @@ Public Class frmScanMode
     Private Sub btnSet_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSet.Click
         Dim strComand As String
 
+        'シリアルポート処理中の確認
+        If frmMain.sptComPort.IsOpen = False Then
+            MessageBox.Show("ポートが接続されていません。", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
         gblCmdCnt = 0
 
         'データを格納

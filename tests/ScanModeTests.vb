@@ -29,7 +29,7 @@ Public Class ScanModeTests
     End Sub
 
     <Fact>
-    Public Sub PortThatCannotOpenIsReportedAndTheDialogWarnsAndAsksNothing()
+    Public Sub PortThatCannotOpenIsReportedAndTheDialogWarnsOnLoadAndSetAndSendsNothing()
         RunOnUiThread(Sub()
                           Dim captions As New List(Of String)
                           Dim tmrClose As Timer = CloseMessageBoxes(captions)
@@ -42,6 +42,8 @@ Public Class ScanModeTests
                               gblEnumSCmnd = enumSCmnd.SetScanModeMulti
                               dialog.Show()
                               Assert.Equal({main.Text, dialog.Text}, captions)
+                              dialog.btnSet.PerformClick()
+                              Assert.Equal({main.Text, dialog.Text, dialog.Text}, captions)
                               Assert.Equal(enumSCmnd.SetScanModeMulti, gblEnumSCmnd)
                               dialog.Close()
                           Finally
