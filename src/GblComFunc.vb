@@ -50,7 +50,7 @@ Module GblComFunc
                 ' The caret is saved before Text is replaced, because assigning Text resets it. It
                 ' is then put one place left, where the removed character stood. At position 0 it
                 ' is left as it is.
-                shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                shtSelStatus = MyTextBox.SelectionStart
                 MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                 If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                 Exit For
@@ -60,7 +60,7 @@ Module GblComFunc
             If bolDigit And Mid(MyTextBox.Text, li_cnt1, 1) = "." Then
                 If li_cnt1 = FLG_LEN Then
                     fncTextBoxNumberCheck = True
-                    shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                    shtSelStatus = MyTextBox.SelectionStart
                     MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                     If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                     Exit For
@@ -71,7 +71,7 @@ Module GblComFunc
                         bolPoint = True
                     Else
                         fncTextBoxNumberCheck = True
-                        shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                        shtSelStatus = MyTextBox.SelectionStart
                         MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                         If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                         Exit For
@@ -87,7 +87,7 @@ Module GblComFunc
 
                 If li_cnt1 = FLG_LEN Then
                     fncTextBoxNumberCheck = True
-                    shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                    shtSelStatus = MyTextBox.SelectionStart
                     MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                     If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                     Exit For
@@ -97,7 +97,7 @@ Module GblComFunc
                 If li_cnt1 = FLG_LEN + 1 Then
                     If Mid(MyTextBox.Text, 1, 1) = "-" Then
                         fncTextBoxNumberCheck = True
-                        shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                        shtSelStatus = MyTextBox.SelectionStart
                         MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                         If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                         Exit For
@@ -122,7 +122,7 @@ Module GblComFunc
 
             If bolGet = False Then
                 fncTextBoxNumberCheck = True
-                shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                shtSelStatus = MyTextBox.SelectionStart
                 MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                 If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                 Exit For
@@ -157,7 +157,7 @@ Module GblComFunc
                 '１文字目は入力できない
                 If li_cnt1 = FLG_LEN Then
                     fncTextBoxCodeCheck = True
-                    shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                    shtSelStatus = MyTextBox.SelectionStart
                     MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                     If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                     Exit For
@@ -165,14 +165,14 @@ Module GblComFunc
                     'カウントアップ
                     If intFlg >= intFlgMax Then
                         fncTextBoxCodeCheck = True
-                        shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                        shtSelStatus = MyTextBox.SelectionStart
                         MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                         If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                         Exit For
                     ElseIf Mid(MyTextBox.Text, li_cnt1 - 1, 1) = strInpChar Then
                         '２つ入力は受け付けない
                         fncTextBoxCodeCheck = True
-                        shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                        shtSelStatus = MyTextBox.SelectionStart
                         MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                         If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                         Exit For
@@ -192,7 +192,7 @@ Module GblComFunc
 
             If bolGet = False Then
                 fncTextBoxCodeCheck = True
-                shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                shtSelStatus = MyTextBox.SelectionStart
                 MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                 If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                 Exit For
@@ -237,7 +237,7 @@ Module GblComFunc
 
             If bolGet = False Then
                 fncTextBoxAbcNumCheck = True
-                shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                shtSelStatus = MyTextBox.SelectionStart
                 MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                 If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                 Exit For
@@ -283,7 +283,7 @@ Module GblComFunc
 
             If bolGet = False Then
                 fncTextBoxCharCheck = True
-                shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+                shtSelStatus = MyTextBox.SelectionStart
                 MyTextBox.Text = Mid(MyTextBox.Text, 1, li_cnt1 - 1) & Mid(MyTextBox.Text, li_cnt1 + 1, Len(MyTextBox.Text) - li_cnt1)
                 If shtSelStatus <= 0 Then Exit For Else MyTextBox.SelectionStart = shtSelStatus - 1
                 Exit For
@@ -344,7 +344,7 @@ Module GblComFunc
         If MyTextBox.Text = strButa Then
             MyTextBox.Text = strButa
         Else
-            shtSelStatus = CType(MyTextBox.SelectionStart, Short)
+            shtSelStatus = MyTextBox.SelectionStart
             MyTextBox.Text = strButa
             If shtSelStatus > 0 Then MyTextBox.SelectionStart = shtSelStatus - 1
         End If
@@ -382,7 +382,7 @@ Module GblComFunc
 
         ' Everything from the first NUL on is dropped, so "AB" & vbNullChar & "CD" gives "AB".
         ' Without a NUL the whole string is kept.
-        intPos = CType(InStr(strMyText, vbNullChar),Short)
+        intPos = InStr(strMyText, vbNullChar)
         If 0 < intPos Then
             NullTrim = Left(strMyText, intPos - 1)
         Else
@@ -455,7 +455,7 @@ Module GblComFunc
         ' Each check call removes at most one character, so the check is repeated Len \ 14 + 1
         ' times. For 30 characters that is 3 passes. Bad characters beyond the number of passes
         ' stay until the next call.
-        shtMax = CType(Len(txtTextBox.Text) \ COND_DATETIME + 1 ,Short)
+        shtMax = Len(txtTextBox.Text) \ COND_DATETIME + 1
 
         ' COND_LIST and COND_LISTCHR fall into Case Else, so those boxes are not filtered. The
         ' return values of the checks are not used.
