@@ -212,14 +212,11 @@ Module GblComFunc
         ' it takes effect only when it is a single character. An empty string adds nothing.
         Dim bolGet As Boolean
         Dim li_cnt1 As Integer
-        Dim intFlg As Short
         Dim shtSelStatus As Short
 
         Const FLG_LEN = 1
 
         fncTextBoxAbcNumCheck = False
-
-        intFlg = 0
 
         For li_cnt1 = FLG_LEN To Len(MyTextBox.Text)
 

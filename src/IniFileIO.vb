@@ -41,7 +41,6 @@ Module IniFileIO
         '구성 : strini = 조회하고자 하는 Key값, strsection = 조회하고자 하는 Section값
         '        strININame = 찾아가만 하는 INI파일 이름
 
-        Dim strtemp As String
         Dim stringbuffer As String
 
         ' The buffer size caps a returned value at 254 characters, one slot being left for the
@@ -52,9 +51,7 @@ Module IniFileIO
 
         ' The API writes a null after the value, so everything from that null onward is leftover
         ' padding.
-        strtemp = Left(stringbuffer, InStr(1, stringbuffer, vbNullChar) - 1)
-
-        GetINIValue = strtemp
+        GetINIValue = Left(stringbuffer, InStr(1, stringbuffer, vbNullChar) - 1)
 
     End Function
 
@@ -87,12 +84,8 @@ Module IniFileIO
 
     Public Function SetINIValue(ByVal strValue As String, ByRef strKey As String, ByRef strSection As String, ByVal strININame As String) As Boolean
 
-        Dim itemp As Integer
-
-        itemp = WritePrivateProfileString(strSection, strKey, strValue, strININame)
-
         ' The API returns nonzero on success, so this gives True only when the write succeeded.
-        SetINIValue = CBool(itemp)
+        SetINIValue = CBool(WritePrivateProfileString(strSection, strKey, strValue, strININame))
 
     End Function
 
