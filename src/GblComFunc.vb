@@ -299,9 +299,9 @@ Module GblComFunc
         ' code 0 to &HFF and 2 otherwise. The character that would pass the limit is dropped,
         ' along with everything after it. With lngLen 5, "あいう" becomes "あい" (4 bytes).
         Dim li_cnt As Integer '文字列のカウンタ
-        Dim buf As Integer '文字列のバイト数
-        Dim strButa As String '文字列
-        Dim intButa As Integer '文字のバイト数
+        Dim intByteCnt As Integer '文字列のバイト数
+        Dim strCutText As String '文字列
+        Dim intCharCode As Integer '文字コード
         Dim shtSelStatus As Short
 
         ' A length of 0 or below empties the box.
@@ -312,37 +312,37 @@ Module GblComFunc
             Exit Sub
         End If
 
-        buf = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(MyTextBox.Text)
+        intByteCnt = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(MyTextBox.Text)
         ' Text whose Shift_JIS byte count already equals lngLen is left unchanged.
-        If lngLen = buf Then
+        If lngLen = intByteCnt Then
             MyTextBox.Text = MyTextBox.Text
             Exit Sub
         End If
 
-        strButa = ""
-        buf = 0
+        strCutText = ""
+        intByteCnt = 0
 
         For li_cnt = 1 To Len(MyTextBox.Text)
 
-            intButa = Asc(Mid(MyTextBox.Text, li_cnt, 1))
-            If intButa >= &H0 And intButa <= &HFF Then
-                buf = buf + 1
-                If buf > lngLen Then Exit For
-                strButa = strButa & Mid(MyTextBox.Text, li_cnt, 1)
+            intCharCode = Asc(Mid(MyTextBox.Text, li_cnt, 1))
+            If intCharCode >= &H0 And intCharCode <= &HFF Then
+                intByteCnt = intByteCnt + 1
+                If intByteCnt > lngLen Then Exit For
+                strCutText = strCutText & Mid(MyTextBox.Text, li_cnt, 1)
             Else
-                buf = buf + 2
-                If buf > lngLen Then Exit For
-                strButa = strButa & Mid(MyTextBox.Text, li_cnt, 1)
+                intByteCnt = intByteCnt + 2
+                If intByteCnt > lngLen Then Exit For
+                strCutText = strCutText & Mid(MyTextBox.Text, li_cnt, 1)
             End If
 
         Next li_cnt
 
         ' The caret is moved only when the text was actually shortened.
-        If MyTextBox.Text = strButa Then
-            MyTextBox.Text = strButa
+        If MyTextBox.Text = strCutText Then
+            MyTextBox.Text = strCutText
         Else
             shtSelStatus = MyTextBox.SelectionStart
-            MyTextBox.Text = strButa
+            MyTextBox.Text = strCutText
             If shtSelStatus > 0 Then MyTextBox.SelectionStart = shtSelStatus - 1
         End If
 
@@ -358,7 +358,7 @@ Module GblComFunc
 
         ' The loop runs at most Len + 1 times, which is enough to strip every trailing backslash.
         ' Each removal is followed by another Trim, so "C:\work\ \" becomes "C:\work".
-        For lngCnt as Short = 0 to Len(txtMyText.Text)
+        For shtCnt as Short = 0 to Len(txtMyText.Text)
             if Right(txtMyText.Text, 1) <> "\" Then
                 Exit For
             else
