@@ -358,13 +358,13 @@ Module GblComFunc
 
         ' The loop runs at most Len + 1 times, which is enough to strip every trailing backslash.
         ' Each removal is followed by another Trim, so "C:\work\ \" becomes "C:\work".
-        For shtCnt as Short = 0 to Len(txtMyText.Text)
-            if Right(txtMyText.Text, 1) <> "\" Then
+        For shtCnt As Short = 0 To Len(txtMyText.Text)
+            If Right(txtMyText.Text, 1) <> "\" Then
                 Exit For
-            else
+            Else
                 txtMyText.Text = Left(txtMyText.Text, Len(txtMyText.Text) - 1)
                 txtMyText.Text = Trim(txtMyText.Text)
-            end if
+            End If
         Next
 
     End Sub
@@ -373,7 +373,7 @@ Module GblComFunc
     '     sMyText 対象文字列
     '     bolTlim TRUEの時はTrim処理した文字列を返す
     '-----------------------------------------------------------------------------
-    Public Function NullTrim(ByRef strMyText as String, ByRef bolTrim As Boolean) As String
+    Public Function NullTrim(ByRef strMyText As String, ByRef bolTrim As Boolean) As String
 
         Dim intPos As Short
 
