@@ -4,7 +4,10 @@ MONO := env LANG=ja_JP.UTF-8 LD_PRELOAD=$(CURDIR)/stubs/libptyioctl.so mono
 OUT := src/bin/Debug/net48
 TESTOUT := tests/bin/Debug/net48
 PORT := $(shell sed -n 's/^PORTNUM=//p' src/1861Wedge.ini | tr -d '\r')
-XVFB := $(if $(DISPLAY),,xvfb-run -a)
+# Xvfb resets when its last client leaves; a connection that Windows Forms opens at that moment is
+# dropped and every window then fails, so the server runs with -noreset.
+XVFBRUN := xvfb-run -a -s "-screen 0 1280x1024x24 -noreset"
+XVFB := $(if $(DISPLAY),,$(XVFBRUN))
 
 .PHONY: build test run
 
@@ -21,7 +24,7 @@ build: stubs/libkernel32stub.so stubs/libptyioctl.so
 test: build
 	dotnet build tests -nologo -v q
 	cp stubs/libkernel32stub.so $(TESTOUT)/
-	cd $(TESTOUT) && xvfb-run -a $(MONO) xunit.console.exe 1861Wedge.Tests.dll -noappdomain -parallel none
+	cd $(TESTOUT) && $(XVFBRUN) $(MONO) xunit.console.exe 1861Wedge.Tests.dll -noappdomain -parallel none
 
 # The reader stand-in answers on a pty linked under the shipped INI's port name, in the program's folder.
 run: build
